@@ -78,7 +78,7 @@ Partial Class Form1
         Me.txtServer.Name = "txtServer"
         Me.txtServer.Size = New System.Drawing.Size(89, 20)
         Me.txtServer.TabIndex = 3
-        Me.txtServer.Text = "192.168.2.76"
+        Me.txtServer.Text = My.Settings.Server
         '
         'pcbMapa
         '
