@@ -31,7 +31,8 @@ Public Module TileServer
             Try
                 Answer(context)
             Catch ex As Exception
-                ' The client went away; serve the next request.
+                ' The client went away, or the answer failed; serve the next request.
+                context.Response.Abort()
             End Try
         End While
     End Sub
@@ -44,7 +45,7 @@ Public Module TileServer
             data = Tile(CInt(dlazdice.Groups(1).Value), CInt(dlazdice.Groups(2).Value), CInt(dlazdice.Groups(3).Value))
             context.Response.ContentType = "image/jpeg"
         ElseIf cesta = "/obce.xml" Then
-            data = IO.File.ReadAllBytes(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "obce.xml"))
+            data = IO.File.ReadAllBytes(IO.Path.Combine(IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location), "obce.xml"))
             context.Response.ContentType = "text/xml"
         Else
             context.Response.StatusCode = 404
