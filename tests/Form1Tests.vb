@@ -33,7 +33,10 @@ Public Class Form1Tests
         f.numPort.Value = port
         f.Show()
         Application.DoEvents()
-        CType(GetType(Form1).GetField("threadProNacitaniMest", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Threading.Thread).Join()
+        Dim nacitani = CType(GetType(Form1).GetField("threadProNacitaniMest", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Threading.Thread)
+        While nacitani.IsAlive
+            Application.DoEvents()
+        End While
         Return f
     End Function
 
@@ -42,7 +45,7 @@ Public Class Form1Tests
         Using casovac As New Timer With {.Interval = 50}
             AddHandler casovac.Tick,
                 Sub()
-                    Dim okno = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(o) o IsNot f)
+                    Dim okno = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(o) o IsNot f AndAlso o.Visible)
                     If okno Is Nothing Then Return
                     casovac.Stop()
                     okno.Controls.OfType(Of TextBox)().First().Text = jmeno
