@@ -30,7 +30,7 @@ Public Class Form1
         gMapy = pcbMapa.CreateGraphics
 
         threadProNacitaniMest = New System.Threading.Thread(AddressOf Me.nactiObce)
-        threadProNacitaniMest.Start()
+        threadProNacitaniMest.Start(String.Format("http://{0}:{1}/obce.xml", txtServer.Text, numPort.Value))
 
 
     End Sub
@@ -73,10 +73,10 @@ Public Class Form1
 
     End Sub
 
-    Private Sub nactiObce()
+    Private Sub nactiObce(url As Object)
 
         Try
-            My.Computer.Network.DownloadFile(String.Format("http://{0}:{1}/obce.xml", txtServer.Text, numPort.Value), Path.Combine(appdata, "mapy-65\obce.xml"))
+            My.Computer.Network.DownloadFile(url, Path.Combine(appdata, "mapy-65\obce.xml"))
         Catch ex As Exception
 
         End Try
@@ -142,9 +142,8 @@ Public Class Form1
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles btnNajdiMesto.Click
-        ' Stops the loader so mesta stops changing during the search. Only towns loaded so far are
-        ' found.
-        threadProNacitaniMest.Abort()
+        ' Waits for the loader so mesta stops changing during the search and every town is found.
+        threadProNacitaniMest.Join()
         listHledanaMesta.Items.Clear()
 
         Dim mestaToSort As New List(Of mesto)

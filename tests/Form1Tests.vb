@@ -65,6 +65,15 @@ Public Class Form1Tests
     Public Sub StartLoadsTheTownsFromTheServer()
         Dim f = Ukaz()
         Assert.Equal({"Praha"}, Hledej(f, "Praha"))
+        f.Close()
+        ' A search while the loader still runs, right after it starts, waits for it.
+        IO.File.Delete(IO.Path.Combine(appdata, "mapy-65\obce.xml"))
+        Dim g As New Form1()
+        g.numPort.Value = port
+        Dim nalezena As String() = Nothing
+        AddHandler g.Load, Sub() nalezena = Hledej(g, "Brno")
+        g.Show()
+        Assert.Equal({"Brno"}, nalezena)
     End Sub
 
     <Fact>
