@@ -56,8 +56,9 @@ Public Class Form1
 
         For i As Integer = -1 To 1 Step 1
             For j As Integer = -1 To 1 Step 1
+                ' Only Překresli, which passes no sender, downloads; a repaint draws the cached tiles.
                 ' Failed downloads are ignored, so a tile already cached is still drawn.
-                downloadImage(kdeJsme.x + i, kdeJsme.y + j)
+                If sender Is Nothing Then downloadImage(kdeJsme.x + i, kdeJsme.y + j)
                 Try
                     Using obrazek As Image = Bitmap.FromFile(Path.Combine(mapfolder, String.Format("img-{0}-{1}-{2}.jpg", Z, kdeJsme.x + i, kdeJsme.y + j)))
                         ' Tile offset i, j from -1 to 1 maps to pixel (i+1)*256, giving 0, 256 or
@@ -126,8 +127,7 @@ Public Class Form1
         kdeJsme.x = Convert.ToInt32(numX.Value)
         kdeJsme.y = Convert.ToInt32(numY.Value)
         Z = Convert.ToInt32(numZ.Value)
-        ' The paint handler draws through gMapy and never reads its arguments, so Nothing is
-        ' accepted.
+        ' The paint handler draws through gMapy; Nothing as sender makes it download the tiles first.
         PictureBox1_Paint(Nothing, Nothing)
     End Sub
 

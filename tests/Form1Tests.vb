@@ -79,6 +79,8 @@ Public Class Form1Tests
     <Fact>
     Public Sub RedrawFetchesTheNineTilesAroundXY()
         Dim f = Ukaz()
+        f.pcbMapa.Refresh()
+        Assert.False(IO.File.Exists(Dlazdice(0, 1, 1)), "a repaint downloads nothing")
         f.numX.Value = 5
         f.numY.Value = 7
         f.numZ.Value = 3
@@ -116,7 +118,9 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub WithTheServerGoneTheCacheIsUsed()
-        Ukaz().Close()
+        Dim prvni = Ukaz()
+        prvni.btnPrekresli.PerformClick()
+        prvni.Close()
         server.Close()
         Dim f = Ukaz()
         f.btnPrekresli.PerformClick()
