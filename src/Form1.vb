@@ -162,6 +162,7 @@ Public Class Form1
 
     Private Sub ListBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles listHledanaMesta.SelectedIndexChanged
         Try
+            If listHledanaMesta.SelectedItem Is Nothing Then Return
             Z = 9
             Dim vybrane_mesto As mesto = CType(listHledanaMesta.SelectedItem, mesto)
             ' The town's pixel coordinate divided by 256 gives the tile index, and CInt rounds, so
