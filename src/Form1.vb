@@ -114,7 +114,7 @@ Public Class Form1
             End Using
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
