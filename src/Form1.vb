@@ -74,7 +74,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub nactiObce(url As Object)
+    Private Sub nactiObce(url As String)
 
         Try
             My.Computer.Network.DownloadFile(url, Path.Combine(appdata, "mapy-65\obce.xml"))
