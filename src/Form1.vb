@@ -47,7 +47,7 @@ Public Class Form1
         End Try
     End Sub
 
-    Private Sub PictureBox1_Paint(sender As Object, e As PaintEventArgs) Handles pcbMapa.Paint
+    Private Sub pcbMapa_Paint(sender As Object, e As PaintEventArgs) Handles pcbMapa.Paint
         If Not Directory.Exists(mapfolder) Then
             Directory.CreateDirectory(mapfolder)
         End If
@@ -119,29 +119,29 @@ Public Class Form1
 
     End Sub
 
-    Private Sub NumericUpDown4_ValueChanged(sender As Object, e As EventArgs) Handles numZ.ValueChanged
+    Private Sub numZ_ValueChanged(sender As Object, e As EventArgs) Handles numZ.ValueChanged
         Z = Convert.ToInt32(numZ.Value)
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnPrekresli.Click
+    Private Sub btnPrekresli_Click(sender As Object, e As EventArgs) Handles btnPrekresli.Click
         kdeJsme.x = Convert.ToInt32(numX.Value)
         kdeJsme.y = Convert.ToInt32(numY.Value)
         Z = Convert.ToInt32(numZ.Value)
         ' The paint handler draws through gMapy; Nothing as sender makes it download the tiles first.
-        PictureBox1_Paint(Nothing, Nothing)
+        pcbMapa_Paint(Nothing, Nothing)
     End Sub
 
-    Private Sub NumericUpDown2_ValueChanged(sender As Object, e As EventArgs) Handles numX.ValueChanged
+    Private Sub numX_ValueChanged(sender As Object, e As EventArgs) Handles numX.ValueChanged
         kdeJsme.x = Convert.ToInt32(numX.Value)
 
     End Sub
 
-    Private Sub NumericUpDown3_ValueChanged(sender As Object, e As EventArgs) Handles numY.ValueChanged
+    Private Sub numY_ValueChanged(sender As Object, e As EventArgs) Handles numY.ValueChanged
         kdeJsme.y = Convert.ToInt32(numY.Value)
 
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles btnNajdiMesto.Click
+    Private Sub btnNajdiMesto_Click(sender As Object, e As EventArgs) Handles btnNajdiMesto.Click
         ' Waits for the loader so mesta stops changing during the search and every town is found.
         threadProNacitaniMest.Join()
         listHledanaMesta.Items.Clear()
@@ -160,7 +160,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub ListBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles listHledanaMesta.SelectedIndexChanged
+    Private Sub listHledanaMesta_SelectedIndexChanged(sender As Object, e As EventArgs) Handles listHledanaMesta.SelectedIndexChanged
         Try
             If listHledanaMesta.SelectedItem Is Nothing Then Return
             Z = 9
@@ -171,7 +171,7 @@ Public Class Form1
             kdeJsme.y = CInt(vybrane_mesto.y / 256)
             numX.Value = kdeJsme.x
             numY.Value = kdeJsme.y
-            Button1_Click(Nothing, Nothing)
+            btnPrekresli_Click(Nothing, Nothing)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
