@@ -38,10 +38,10 @@ Public Class Form1
 
     Private Sub downloadImage(x, y)
         Dim url As String = String.Format("http://{0}:{1}/{2}/{3}/{4}.jpg", txtServer.Text, numPort.Value, Z, x, y)
-        Dim cilovyVmere = Path.Combine(mapfolder, String.Format("img-{0}-{1}-{2}.jpg", Z, x, y))
+        Dim cilovySoubor = Path.Combine(mapfolder, String.Format("img-{0}-{1}-{2}.jpg", Z, x, y))
 
         Try
-            My.Computer.Network.DownloadFile(url, cilovyVmere)
+            My.Computer.Network.DownloadFile(url, cilovySoubor)
         Catch ex As Exception
 
         End Try
@@ -89,18 +89,18 @@ Public Class Form1
                 While Not soubor.EndOfStream
                     Try
                         Dim data As String = soubor.ReadLine()
-                        Dim radky = data.Split(" ")
+                        Dim slova = data.Split(" ")
 
                         ' Each line needs at least six space-separated tokens. This drops the
                         ' first 7 characters and the last one of token 3, so a 15-character token
                         ' yields 7.
-                        Dim prijmeniMesta = radky(3).Substring(7, radky(3).Length - 8)
-                        Dim xmesta = radky(4).Substring(3, radky(4).Length - 4)
-                        Dim ymesta = radky(5).Substring(3, radky(5).Length - 6)
+                        Dim jmenoMesta = slova(3).Substring(7, slova(3).Length - 8)
+                        Dim xmesta = slova(4).Substring(3, slova(4).Length - 4)
+                        Dim ymesta = slova(5).Substring(3, slova(5).Length - 6)
 
                         ' The x and y strings convert to Integer here. A non-numeric value throws,
                         ' and the inner Catch skips only that line.
-                        Dim mesto_ As New mesto With {.jmeno = prijmeniMesta, .x = xmesta, .y = ymesta}
+                        Dim mesto_ As New mesto With {.jmeno = jmenoMesta, .x = xmesta, .y = ymesta}
                         mesta.Add(mesto_)
 
                     Catch ex As Exception
@@ -148,10 +148,10 @@ Public Class Form1
 
         Dim mestaToSort As New List(Of mesto)
 
-        Dim prijmeniMesta = InputBox("Zadejte název města (obce)", "Hledat město (obec)")
+        Dim jmenoMesta = InputBox("Zadejte název města (obce)", "Hledat město (obec)")
         For Each m In mesta
             ' Matches only the whole name, ignoring case. Every duplicate is listed.
-            If m.jmeno.ToUpper = prijmeniMesta.ToUpper Then
+            If m.jmeno.ToUpper = jmenoMesta.ToUpper Then
                 listHledanaMesta.Items.Add(m)
                 mestaToSort.Add(m)
             End If
