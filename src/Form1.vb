@@ -88,8 +88,7 @@ Public Class Form1
             Using soubor As New StreamReader(Path.Combine(appdata, "mapy-65\obce.xml"))
                 While Not soubor.EndOfStream
                     Try
-                        Dim data As String = soubor.ReadLine()
-                        Dim slova = data.Split(" ")
+                        Dim slova = soubor.ReadLine().Split(" ")
 
                         ' Each line needs at least six space-separated tokens. This drops the
                         ' first 7 characters and the last one of token 3, so a 15-character token
@@ -100,8 +99,7 @@ Public Class Form1
 
                         ' The x and y strings convert to Integer here. A non-numeric value throws,
                         ' and the inner Catch skips only that line.
-                        Dim mesto_ As New mesto With {.jmeno = jmenoMesta, .x = xmesta, .y = ymesta}
-                        mesta.Add(mesto_)
+                        mesta.Add(New mesto With {.jmeno = jmenoMesta, .x = xmesta, .y = ymesta})
 
                     Catch ex As Exception
 
